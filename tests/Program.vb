@@ -1,0 +1,31 @@
+Imports DXApplication3.My
+
+''' <summary>
+''' Base of the tests: the program's forms are its own default instances (My.Forms), as the program
+''' joins them, and are disposed after each test so that the next one starts afresh.
+''' </summary>
+Public MustInherit Class ProgramTest
+    Implements IDisposable
+
+    Friend ReadOnly Property Forms As MyProject.MyForms
+        Get
+            Return MyProject.Forms
+        End Get
+    End Property
+
+    ''' <summary>Runs the message loop until the condition holds; fails after the given seconds.</summary>
+    Protected Shared Sub WaitFor(condition As Func(Of Boolean), seconds As Integer, what As String)
+        Dim deadline = Date.Now.AddSeconds(seconds)
+        Do Until condition()
+            If Date.Now > deadline Then Throw New TimeoutException("Waited in vain for " & what)
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
+            form.Dispose()
+        Next
+    End Sub
+End Class
