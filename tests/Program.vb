@@ -23,6 +23,28 @@ Public MustInherit Class ProgramTest
         Loop
     End Sub
 
+    ''' <summary>Clicks a control as the user would, raising its Click event.</summary>
+    Protected Shared Sub Click(control As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+            Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>Does the action, closing each message box that opens meanwhile; returns their texts.</summary>
+    Protected Shared Function MessagesOf(action As Action) As List(Of String)
+        Dim texts As New List(Of String)
+        Using closer As New Timer With {.Interval = 100, .Enabled = True}
+            AddHandler closer.Tick,
+                Sub()
+                    For Each box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                        texts.Add(CStr(box.GetType().GetProperty("UIAMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box)))
+                        box.Close()
+                    Next
+                End Sub
+            action()
+        End Using
+        Return texts
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
             form.Dispose()
