@@ -118,6 +118,8 @@ Public Class Form1
                 Dim resStream As Stream = response.GetResponseStream
                 Dim sr As New StreamReader(resStream)
                 Dim rawHtml As String = sr.ReadToEnd
+                ' Closing frees the connection for the next request.
+                response.Close()
 
                 ' Variables
                 Dim title As String = ""

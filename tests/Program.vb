@@ -46,8 +46,8 @@ Public MustInherit Class ProgramTest
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each form As Form In Application.OpenForms.Cast(Of Form).ToList()
-            form.Dispose()
-        Next
+        Forms.Form1 = Nothing
+        Forms.XtraForm1 = Nothing
+        Forms.XtraForm2 = Nothing
     End Sub
 End Class

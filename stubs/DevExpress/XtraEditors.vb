@@ -18,10 +18,29 @@ Namespace DevExpress.XtraEditors
         Vertical
     End Enum
 
-    ''' <summary>A skinnable form: a plain Form that keeps its border effect.</summary>
+    ''' <summary>
+    ''' A skinnable form: a plain Form that keeps its border effect. It behaves as a form does on
+    ''' Windows where Mono's differs: Mono makes a shown form active only through a window manager,
+    ''' and one shown again after Hide not at all, so here a form is active while it is visible;
+    ''' and Mono gives back the forms that ShowDialog disabled only when the dialog closes, so here
+    ''' they are given back when it is hidden too.
+    ''' </summary>
     Public Class XtraForm
         Inherits Form
+        Private Const Hidden = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Public Property FormBorderEffect As FormBorderEffect
+
+        Protected Overrides Sub SetVisibleCore(value As Boolean)
+            MyBase.SetVisibleCore(value)
+            GetType(Form).GetProperty("IsActive", Hidden).SetValue(Me, value)
+            If Not value Then
+                Dim disabled = CType(GetType(Form).GetField("disabled_by_showdialog", Hidden).GetValue(Me), ArrayList)
+                For Each form As Form In disabled
+                    form.Enabled = True
+                Next
+                disabled.Clear()
+            End If
+        End Sub
     End Class
 
     ''' <summary>
