@@ -23,6 +23,23 @@ Public MustInherit Class ProgramTest
         Loop
     End Sub
 
+    ''' <summary>Opens Form1 and, once its link and MP3 sites have loaded, pastes the link into it.</summary>
+    Friend Function Pasted(link As String) As DXApplication3.Form1
+        Dim form = Forms.Form1
+        form.Show()
+        WaitFor(Function() form.WebBrowser1.Document IsNot Nothing And form.WebBrowser2.Document IsNot Nothing, 10, "the sites")
+        Clipboard.SetText(link)
+        Click(form.TextEdit1)
+        Return form
+    End Function
+
+    ''' <summary>The path in ~/Downloads where a file of this name lands; any earlier one is removed.</summary>
+    Protected Shared Function Downloaded(name As String) As String
+        Dim file = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "Downloads", name)
+        If IO.File.Exists(file) Then IO.File.Delete(file)
+        Return file
+    End Function
+
     ''' <summary>Clicks a control as the user would, raising its Click event.</summary>
     Protected Shared Sub Click(control As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).

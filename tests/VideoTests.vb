@@ -1,27 +1,13 @@
-Imports System.IO
-
 ''' <summary>Jobs 3 and 4: Generate Links lists a video's formats and downloads the chosen one, or falls back.</summary>
 Public Class VideoTests
     Inherits ProgramTest
 
-    Private ReadOnly downloads As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "Downloads")
-
-    ''' <summary>Opens Form1, pastes the link once the link site has loaded, and picks Video.</summary>
+    ''' <summary>Pastes the link and picks Video.</summary>
     Private Function VideoChosen(link As String) As DXApplication3.Form1
-        Dim form = Forms.Form1
-        form.Show()
-        WaitFor(Function() form.WebBrowser1.Document IsNot Nothing, 10, "the link site")
-        Clipboard.SetText(link)
-        Click(form.TextEdit1)
+        Dim form = Pasted(link)
         form.RadioButton1.Checked = True
         Assert.Equal("Generate Links", form.SimpleButton1.Text)
         Return form
-    End Function
-
-    Private Function Downloaded(name As String) As String
-        Dim file = Path.Combine(downloads, name)
-        If IO.File.Exists(file) Then IO.File.Delete(file)
-        Return file
     End Function
 
     <Fact>

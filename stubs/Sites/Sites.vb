@@ -75,15 +75,18 @@ Module Sites
                 Formats.Contains(Replace(If(fields("format"), ""), ".", " ")) Then
             SendFile(response, video, fields("format"))
 
-        ElseIf host = "convert2mp3.net" AndAlso path = "/" Then
-            SendPage(response, "convert2mp3.net", If(known,
-                     "<form action=""/convert.php"" method=""post""><input type=""hidden"" name=""id"" value=""" & video.Id & """>" &
-                     "<p>" & e(video.Title) & "</p><button type=""submit"">Convert</button></form>",
-                     "<form action=""/"" method=""post""><input id=""urlinput"" name=""url"" value="""">" &
-                     "<input type=""submit"" value=""convert""></form>"))
-
-        ElseIf host = "convert2mp3.net" AndAlso path = "/convert.php" AndAlso known Then
-            SendPage(response, "convert2mp3.net", "<a href=""http://dl3.convert2mp3.net/download.php?id=" & video.Id & """>Download MP3</a>")
+        ElseIf host = "convert2mp3.net" Then
+            ' Every page starts with the form for a link; a sent link gives the form that converts
+            ' it, and the conversion gives the download link.
+            Dim page = "<form action=""/"" method=""post""><input id=""urlinput"" name=""url"" value="""">" &
+                       "<input type=""submit"" value=""convert""></form>"
+            If known AndAlso path = "/" Then
+                page &= "<form action=""/convert.php"" method=""post""><input type=""hidden"" name=""id"" value=""" & video.Id & """>" &
+                        "<p>" & e(video.Title) & "</p><button type=""submit"">Convert</button></form>"
+            ElseIf known AndAlso path = "/convert.php" Then
+                page &= "<a href=""http://dl3.convert2mp3.net/download.php?id=" & video.Id & """>Download MP3</a>"
+            End If
+            SendPage(response, "convert2mp3.net", page)
 
         ElseIf host.EndsWith(".convert2mp3.net") AndAlso path = "/download.php" AndAlso known Then
             SendFile(response, video, "mp3")
