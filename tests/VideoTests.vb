@@ -36,6 +36,19 @@ Public Class VideoTests
     End Sub
 
     <Fact>
+    Public Sub ClosingTheFormatListResetsForm1()
+        Dim form = VideoChosen("http://www.youtube.com/watch?v=kLmNoPqRsTu")
+        Dim picker = Forms.XtraForm1
+        AddHandler picker.Activated, Sub() picker.BeginInvoke(New Action(AddressOf picker.Close))
+        form.SimpleButton1.PerformClick()
+        WaitFor(Function() form.TextEdit1.Text = "", 20, "the reset")
+        Assert.False(picker.Visible)
+        Assert.True(form.Enabled)
+        Assert.Equal("Get Video", form.SimpleButton1.Text)
+        Assert.Equal(0, form.ListBox1.Items.Count)
+    End Sub
+
+    <Fact>
     Public Sub AVideoTheLinkSiteCannotListDownloadsThroughTheFallback()
         Dim file = Downloaded("Old Cartoon Restored.mp4")
         Dim form = VideoChosen("http://www.youtube.com/watch?v=zYxWvUtSrQp")

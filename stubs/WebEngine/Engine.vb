@@ -96,8 +96,6 @@ Namespace Mono.WebKit
                     ' finalizer's thread; the engine holds nothing that needs releasing.
                     GC.SuppressFinalize(control)
                     result = True
-                Case "get_Initialized"
-                    result = control IsNot Nothing
                 Case "get_Navigation"
                     result = GetTransparentProxy()
                 Case "get_Document"
@@ -242,8 +240,6 @@ Namespace Mono.WebKit
                     result = If(titled Is Nothing, "", HtmlEntity.DeEntitize(titled.InnerText))
                 Case "get_Url"
                     result = address
-                Case "get_TagName"
-                    result = node.Name.ToUpper()
                 Case "get_Owner"
                     result = GetTransparentProxy()
                 Case "GetAttribute"
@@ -306,10 +302,6 @@ Namespace Mono.WebKit
             Select Case member
                 Case "GetEnumerator"
                     result = items.GetEnumerator()
-                Case "get_Count"
-                    result = items.Count
-                Case "get_Item"
-                    result = items(CInt(args(0)))
                 Case Else
                     Return False
             End Select
