@@ -33,11 +33,9 @@ Public MustInherit Class ProgramTest
         Return form
     End Function
 
-    ''' <summary>The path in ~/Downloads where a file of this name lands; any earlier one is removed.</summary>
+    ''' <summary>The path in ~/Downloads where a file of this name lands.</summary>
     Protected Shared Function Downloaded(name As String) As String
-        Dim file = IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "Downloads", name)
-        If IO.File.Exists(file) Then IO.File.Delete(file)
-        Return file
+        Return IO.Path.Combine(Environment.GetEnvironmentVariable("HOME"), "Downloads", name)
     End Function
 
     ''' <summary>Clicks a control as the user would, raising its Click event.</summary>
