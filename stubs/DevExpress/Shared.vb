@@ -56,10 +56,7 @@ End Namespace
 Namespace DevExpress.Skins
 
     Public NotInheritable Class SkinManager
-        Public Shared Property AllowFormSkins As Boolean
-
         Public Shared Sub EnableFormSkins()
-            AllowFormSkins = True
         End Sub
     End Class
 
