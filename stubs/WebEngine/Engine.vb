@@ -225,8 +225,7 @@ Namespace Mono.WebKit
             Dim root = node.OwnerDocument.DocumentNode
             Select Case member
                 Case "GetElementById"
-                    Dim found = node.OwnerDocument.GetElementbyId(CStr(args(0)))
-                    result = If(found Is Nothing, Nothing, New Node(engine, found, address).GetTransparentProxy())
+                    result = ProxyOf(node.OwnerDocument.GetElementbyId(CStr(args(0))))
                 Case "GetElementsByTagName"
                     result = Collect(node.Descendants(CStr(args(0)).ToLower()))
                 Case "get_Forms"
@@ -234,7 +233,7 @@ Namespace Mono.WebKit
                 Case "get_All"
                     result = Collect(node.Descendants().Where(Function(n) n.NodeType = HtmlNodeType.Element))
                 Case "get_DocumentElement"
-                    result = New Node(engine, If(root.Element("html"), root), address).GetTransparentProxy()
+                    result = ProxyOf(If(root.Element("html"), root))
                 Case "get_Title"
                     Dim titled = root.Descendants("title").FirstOrDefault()
                     result = If(titled Is Nothing, "", HtmlEntity.DeEntitize(titled.InnerText))
@@ -254,8 +253,13 @@ Namespace Mono.WebKit
             Return True
         End Function
 
+        ''' <summary>Another node of this page, as the DOM interfaces see it; Nothing stays Nothing.</summary>
+        Private Function ProxyOf(other As HtmlNode) As Object
+            Return If(other Is Nothing, Nothing, New Node(engine, other, address).GetTransparentProxy())
+        End Function
+
         Private Function Collect(nodes As IEnumerable(Of HtmlNode)) As Object
-            Return New Elements(nodes.Select(Function(n) New Node(engine, n, address).GetTransparentProxy())).GetTransparentProxy()
+            Return New Elements(nodes.Select(AddressOf ProxyOf)).GetTransparentProxy()
         End Function
 
         ''' <summary>A click on a link follows it; a click on a submit button, or submit on a form, sends the form.</summary>
@@ -299,12 +303,8 @@ Namespace Mono.WebKit
         End Sub
 
         Protected Overrides Function Answer(member As String, args As Object(), ByRef result As Object) As Boolean
-            Select Case member
-                Case "GetEnumerator"
-                    result = items.GetEnumerator()
-                Case Else
-                    Return False
-            End Select
+            If member <> "GetEnumerator" Then Return False
+            result = items.GetEnumerator()
             Return True
         End Function
     End Class
