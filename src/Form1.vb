@@ -40,7 +40,7 @@ Public Class Form1
     Dim sty As Boolean = False
     ''' <summary>
     ''' Set by WebBrowser4_DocumentTitleChanged and polled by Timer3_Tick, which starts Recovery
-    ''' once it turns True.
+    ''' once it turns True and sets it back to False.
     ''' </summary>
     Dim lt As Boolean = False
 
@@ -131,7 +131,7 @@ Public Class Form1
                 title = GetBetween(titleBoundries, "title=""", """")
 
                 ' Get Description
-                description = GetBetween(rawHtml, "<p id=""eow-description"" >", "</p>")
+                If rawHtml.Contains("<p id=""eow-description"" >") Then description = GetBetween(rawHtml, "<p id=""eow-description"" >", "</p>")
 
 
                 ' Format Raw HTML
@@ -216,8 +216,8 @@ Public Class Form1
         ' so the chain matches nothing on the same click.
         If SimpleButton1.Text = "Extract Mp3" Then
 
-            WebBrowser2.Document.GetElementById("urlinput").SetAttribute("value", TextEdit1.Text)
             Try
+                WebBrowser2.Document.GetElementById("urlinput").SetAttribute("value", TextEdit1.Text)
                 WebBrowser2.Document.Forms(0).InvokeMember("submit")
             Catch ex As Exception
                 MsgBox("Something went wrong, Please terminate the app and try again " + ex.Message, MsgBoxStyle.Critical, "Error")
@@ -733,8 +733,8 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Once the page title contains "MP4", lt becomes True; nothing in this file sets it back to
-    ''' False.
+    ''' Once the page title contains "MP4", lt becomes True; Timer3_Tick sets it back to False when
+    ''' it starts Recovery, so each fallback waits for its own page.
     ''' </summary>
     Private Sub WebBrowser4_DocumentTitleChanged(sender As Object, e As EventArgs) Handles WebBrowser4.DocumentTitleChanged
         If WebBrowser4.DocumentTitle.Contains("MP4") Then
@@ -759,6 +759,7 @@ Public Class Form1
     ''' </summary>
     Private Sub Timer3_Tick(sender As Object, e As EventArgs) Handles Timer3.Tick
         If lt = True Then
+            lt = False
             Recovery.Start()
             Timer3.Stop()
         End If
@@ -766,8 +767,8 @@ Public Class Form1
 
     ''' <summary>
     ''' Fires many times while the page updates. It only scans while the result window is hidden,
-    ''' the label does not read "Done", and a link is present. Matches are appended to ListBox1,
-    ''' which only the reset paths clear.
+    ''' the label does not read "Done", and a link is present. Each firing lists the page's matches
+    ''' afresh in ListBox1.
     ''' </summary>
     Private Sub WebBrowser1_StatusTextChanged(sender As Object, e As EventArgs) Handles WebBrowser1.StatusTextChanged
         If XtraForm1.Visible = False And Not LabelControl8.Text.Contains("Done") And Not TextEdit1.Text = "" Then
@@ -781,6 +782,8 @@ Public Class Form1
                 ' Titles containing this text count as format entries.
                 Dim myString2 As String = "video format"
 
+                ' Each firing scans the whole page, so the list starts again from its titles.
+                ListBox1.Items.Clear()
                 For Each o As Object In ListBoxOne2.Items
                     If o.contains(myString2) Then
                         ListBox1.Items.Add(o)
@@ -810,7 +813,7 @@ Public Class Form1
                     For Each i As HtmlElement In collection
                         Dim str1 As String = i.GetAttribute("data-hid").ToString()
                         If str1.Contains("youtube.com") Then
-                            WebBrowser4.Navigate("http://youtubeinmp4.com/youtube.php?video=" & TextEdit1.Text)
+                            WebBrowser4.Navigate("http://youtubeinmp4.com/youtube.php?video=" & Uri.EscapeDataString(TextEdit1.Text))
                             Timer3.Start()
                             Return
                         Else

@@ -16,8 +16,9 @@ Public Class XtraForm1
         ' makes sure EndUpdate runs even if an Add throws.
         itms.BeginUpdate()
         Try
-            ' Items are appended, not replaced, and the list is emptied by the resets in
-            ' FormClosing and SimpleButton1_Click.
+            ' The list is filled afresh on each activation, so switching back to this window
+            ' lists each format once; the resets in FormClosing and SimpleButton1_Click empty it.
+            itms.Clear()
             For Each obj In ComboBox1.Items
                 itms.Add(obj)
             Next

@@ -20,4 +20,16 @@ Public Class Mp3Tests
         Assert.Equal("Video Title", form.LabelControl5.Text)
         Assert.False(form.RadioButton1.Enabled Or form.RadioButton2.Enabled)
     End Sub
+
+    <Fact>
+    Public Sub ExtractingBeforeTheMp3SiteHasLoadedSaysSomethingWentWrong()
+        Dim form = Forms.Form1
+        form.Show()
+        Clipboard.SetText("http://www.youtube.com/watch?v=kLmNoPqRsTu")
+        Click(form.TextEdit1)
+        form.RadioButton2.Checked = True
+        Dim messages = MessagesOf(AddressOf form.SimpleButton1.PerformClick)
+        Assert.StartsWith("Something went wrong, Please terminate the app and try again", Assert.Single(messages))
+        Assert.Equal("Extracting:", form.LabelControl8.Text)
+    End Sub
 End Class

@@ -40,7 +40,12 @@ Public MustInherit Class ProgramTest
 
     ''' <summary>Clicks a control as the user would, raising its Click event.</summary>
     Protected Shared Sub Click(control As Control)
-        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
+        Raise(control, "OnClick")
+    End Sub
+
+    ''' <summary>Raises a control's event as Windows would, through its protected On method.</summary>
+    Protected Shared Sub Raise(control As Control, onEvent As String)
+        control.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
             Invoke(control, {EventArgs.Empty})
     End Sub
 

@@ -15,19 +15,32 @@ Public Class VideoTests
         Dim file = Downloaded("Morning Walk in the Hills.webm")
         Dim form = VideoChosen("http://www.youtube.com/watch?v=aBcDeFgHiJk")
         Dim picker = Forms.XtraForm1
-        Dim listed As String() = Nothing
+        Dim listed As String() = Nothing, titles = 0, changedAgain = False
+        ' The status text changes once more while the results page updates.
+        AddHandler form.WebBrowser1.StatusTextChanged,
+            Sub()
+                If form.ListBox1.Items.Count = 0 Or changedAgain Then Return
+                changedAgain = True
+                Raise(form.WebBrowser1, "OnStatusTextChanged")
+            End Sub
         AddHandler picker.Activated,
             Sub()
                 If listed IsNot Nothing Then Return
-                listed = picker.ComboBoxEdit1.Items.Cast(Of String).ToArray()
+                listed = {}
                 picker.BeginInvoke(New Action(Sub()
+                                                  ' The user switches to another window and back.
+                                                  Raise(picker, "OnActivated")
+                                                  listed = picker.ComboBoxEdit1.Items.Cast(Of String).ToArray()
+                                                  titles = form.ListBox1.Items.Count
                                                   picker.ComboBoxEdit1.SelectedIndex = 1
                                                   picker.SimpleButton1.PerformClick()
                                               End Sub))
             End Sub
         form.SimpleButton1.PerformClick()
         WaitFor(Function() IO.File.Exists(file), 20, "the chosen video file")
+        Assert.True(changedAgain)
         Assert.Equal({"720p video format mp4", "360p video format webm", "240p video format flv", "144p video format 3gp"}, listed)
+        Assert.Equal(4, titles)
         Assert.Equal("Stand-in 360p.webm file of video aBcDeFgHiJk", IO.File.ReadAllText(file))
         Assert.Equal("", form.TextEdit1.Text)
         Assert.Equal("Video Title", form.LabelControl5.Text)

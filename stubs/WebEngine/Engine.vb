@@ -80,7 +80,6 @@ Namespace Mono.WebKit
         Private control As Forms.WebBrowser
         Private ReadOnly handlers As New Dictionary(Of String, [Delegate])
         Private page As Node
-        Private title As String = ""
 
         Public Sub New(type As Type)
             MyBase.New(type)
@@ -191,12 +190,12 @@ Namespace Mono.WebKit
         End Sub
 
         ''' <summary>
-        ''' Mono's WebBrowser never raises DocumentTitleChanged, so the engine does, before the
-        ''' program's own handlers see the page complete; reading Document lets DocumentTitle see it.
+        ''' Mono's WebBrowser never raises DocumentTitleChanged, so the engine does for each page, as a
+        ''' browser titles every page it loads, before the program's own handlers see the page complete;
+        ''' reading Document lets DocumentTitle see it.
         ''' </summary>
         Private Sub OnDocumentCompleted(sender As Object, e As Forms.WebBrowserDocumentCompletedEventArgs)
-            If control.Document.Title <> title Then
-                title = control.Document.Title
+            If control.Document IsNot Nothing Then
                 GetType(Forms.WebBrowser).GetMethod("OnDocumentTitleChanged", BindingFlags.NonPublic Or BindingFlags.Instance).
                     Invoke(control, {EventArgs.Empty})
             End If
