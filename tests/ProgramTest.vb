@@ -44,9 +44,9 @@ Public MustInherit Class ProgramTest
     End Sub
 
     ''' <summary>Raises a control's event as Windows would, through its protected On method.</summary>
-    Protected Shared Sub Raise(control As Control, onEvent As String)
+    Protected Shared Sub Raise(control As Control, onEvent As String, Optional e As EventArgs = Nothing)
         control.GetType().GetMethod(onEvent, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(control, {EventArgs.Empty})
+            Invoke(control, {If(e, EventArgs.Empty)})
     End Sub
 
     ''' <summary>Does the action, closing each message box that opens meanwhile; returns their texts.</summary>

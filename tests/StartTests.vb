@@ -17,8 +17,7 @@ Public Class StartTests
     Public Sub HelpButtonOpensXtraForm2()
         Dim form = Forms.Form1
         form.Show()
-        GetType(Form).GetMethod("OnHelpButtonClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).
-            Invoke(form, {New ComponentModel.CancelEventArgs()})
+        Raise(form, "OnHelpButtonClicked", New ComponentModel.CancelEventArgs())
         WaitFor(Function() Forms.XtraForm2.Visible, 5, "the help window")
         Assert.Contains("Url box", Forms.XtraForm2.LabelControl1.Text)
     End Sub
