@@ -352,15 +352,14 @@ Public Class Form1
                 ' at most 13 entries reach XtraForm1.
                 ListBox1.SelectedIndex = 0
                 ComboBox1.SelectedIndex = 0
-                Dim la As String = ComboBox1.SelectedItem
-                Dim la2 As String
-                If la.Contains("webm") Then
-                    la2 = la.Substring(la.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    la2 = la.Substring(la.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim la1 As String = ListBox1.SelectedItem & " " & la2
-                XtraForm1.ComboBox1.Items.Add(la1)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
 
             Catch ex As Exception
             End Try
@@ -368,15 +367,14 @@ Public Class Form1
             Try
                 ListBox1.SelectedIndex = 1
                 ComboBox1.SelectedIndex = 1
-                Dim laa As String = ComboBox1.SelectedItem
-                Dim laa2 As String
-                If laa.Contains("webm") Then
-                    laa2 = laa.Substring(laa.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa2 = laa.Substring(laa.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa1 As String = ListBox1.SelectedItem & " " & laa2
-                XtraForm1.ComboBox1.Items.Add(laa1)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
@@ -384,30 +382,28 @@ Public Class Form1
             Try
                 ListBox1.SelectedIndex = 2
                 ComboBox1.SelectedIndex = 2
-                Dim laa3 As String = ComboBox1.SelectedItem
-                Dim laa4 As String
-                If laa3.Contains("webm") Then
-                    laa4 = laa3.Substring(laa3.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa4 = laa3.Substring(laa3.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa5 As String = ListBox1.SelectedItem & " " & laa4
-                XtraForm1.ComboBox1.Items.Add(laa5)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 3
                 ComboBox1.SelectedIndex = 3
-                Dim laa6 As String = ComboBox1.SelectedItem
-                Dim laa7 As String
-                If laa6.Contains("webm") Then
-                    laa7 = laa6.Substring(laa6.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa7 = laa6.Substring(laa6.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa8 As String = ListBox1.SelectedItem & " " & laa7
-                XtraForm1.ComboBox1.Items.Add(laa8)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
@@ -415,135 +411,126 @@ Public Class Form1
             Try
                 ListBox1.SelectedIndex = 4
                 ComboBox1.SelectedIndex = 4
-                Dim laa9 As String = ComboBox1.SelectedItem
-                Dim laa10 As String
-                If laa9.Contains("webm") Then
-                    laa10 = laa9.Substring(laa9.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa10 = laa9.Substring(laa9.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa11 As String = ListBox1.SelectedItem & " " & laa10
-                XtraForm1.ComboBox1.Items.Add(laa11)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 5
                 ComboBox1.SelectedIndex = 5
-                Dim laa12 As String = ComboBox1.SelectedItem
-                Dim laa13 As String
-                If laa12.Contains("webm") Then
-                    laa13 = laa12.Substring(laa12.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa13 = laa12.Substring(laa12.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa14 As String = ListBox1.SelectedItem & " " & laa13
-                XtraForm1.ComboBox1.Items.Add(laa14)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 6
                 ComboBox1.SelectedIndex = 6
-                Dim laa15 As String = ComboBox1.SelectedItem
-                Dim laa16 As String
-                If laa15.Contains("webm") Then
-                    laa16 = laa15.Substring(laa15.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa16 = laa15.Substring(laa15.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa17 As String = ListBox1.SelectedItem & " " & laa16
-                XtraForm1.ComboBox1.Items.Add(laa17)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 7
                 ComboBox1.SelectedIndex = 7
-                Dim laa18 As String = ComboBox1.SelectedItem
-                Dim laa19 As String
-                If laa18.Contains("webm") Then
-                    laa19 = laa18.Substring(laa18.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa19 = laa18.Substring(laa18.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa20 As String = ListBox1.SelectedItem & " " & laa19
-                XtraForm1.ComboBox1.Items.Add(laa20)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 8
                 ComboBox1.SelectedIndex = 8
-                Dim laa21 As String = ComboBox1.SelectedItem
-                Dim laa22 As String
-                If laa21.Contains("webm") Then
-                    laa22 = laa21.Substring(laa21.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa22 = laa21.Substring(laa21.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa23 As String = ListBox1.SelectedItem & " " & laa22
-                XtraForm1.ComboBox1.Items.Add(laa23)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 9
                 ComboBox1.SelectedIndex = 9
-                Dim laa24 As String = ComboBox1.SelectedItem
-                Dim laa25 As String
-                If laa24.Contains("webm") Then
-                    laa25 = laa24.Substring(laa24.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa25 = laa24.Substring(laa24.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa26 As String = ListBox1.SelectedItem & " " & laa25
-                XtraForm1.ComboBox1.Items.Add(laa26)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 10
                 ComboBox1.SelectedIndex = 10
-                Dim laa27 As String = ComboBox1.SelectedItem
-                Dim laa28 As String
-                If laa27.Contains("webm") Then
-                    laa28 = laa27.Substring(laa27.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa28 = laa27.Substring(laa27.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa29 As String = ListBox1.SelectedItem & " " & laa28
-                XtraForm1.ComboBox1.Items.Add(laa29)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 11
                 ComboBox1.SelectedIndex = 11
-                Dim laa30 As String = ComboBox1.SelectedItem
-                Dim laa31 As String
-                If laa30.Contains("webm") Then
-                    laa31 = laa30.Substring(laa30.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa31 = laa30.Substring(laa30.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa32 As String = ListBox1.SelectedItem & " " & laa31
-                XtraForm1.ComboBox1.Items.Add(laa32)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
             Try
                 ListBox1.SelectedIndex = 12
                 ComboBox1.SelectedIndex = 12
-                Dim laa33 As String = ComboBox1.SelectedItem
-                Dim laa34 As String
-                If laa33.Contains("webm") Then
-                    laa34 = laa33.Substring(laa33.Length - 4, 4)
+                Dim fileName As String = ComboBox1.SelectedItem
+                Dim extension As String
+                If fileName.Contains("webm") Then
+                    extension = fileName.Substring(fileName.Length - 4, 4)
                 Else
-                    laa34 = laa33.Substring(laa33.Length - 3, 3)
+                    extension = fileName.Substring(fileName.Length - 3, 3)
                 End If
-                Dim laa35 As String = ListBox1.SelectedItem & " " & laa34
-                XtraForm1.ComboBox1.Items.Add(laa35)
+                XtraForm1.ComboBox1.Items.Add(ListBox1.SelectedItem & " " & extension)
             Catch ex As Exception
             End Try
 
