@@ -23,26 +23,26 @@ Imports System.Windows.Forms
 Public Class Form1
 
     ''' <summary>
-    ''' Text that T1_Tick writes into LabelControl3 one character per tick; Counter1 holds the index
-    ''' of the next character to print.
+    ''' Text that T1_Tick writes into LabelControl3 one character per tick; creditsIndex holds the
+    ''' index of the next character to print.
     ''' </summary>
-    Dim S1 As String = "Created by Alex Sample. Copyrigth © 2015         "
-    Dim Counter1 As Integer = 0
-    Dim Counter2 As Integer = 0
+    Dim credits As String = "Created by Alex Sample. Copyrigth © 2015         "
+    Dim creditsIndex As Integer = 0
+    Dim generatingIndex As Integer = 0
     ''' <summary>
-    ''' Used the same way with Counter2 by Timer2_Tick, which animates LabelControl8 while links are
-    ''' generated.
+    ''' Used the same way with generatingIndex by Timer2_Tick, which animates LabelControl8 while
+    ''' links are generated.
     ''' </summary>
-    Dim s2 As String = "Generating......"
+    Dim generating As String = "Generating......"
     ''' <summary>
     ''' Set to True when the link scan hands its work to Timer1.
     ''' </summary>
-    Dim sty As Boolean = False
+    Dim linksFound As Boolean = False
     ''' <summary>
     ''' Set by WebBrowser4_DocumentTitleChanged and polled by Timer3_Tick, which starts Recovery
     ''' once it turns True and sets it back to False.
     ''' </summary>
-    Dim lt As Boolean = False
+    Dim mp4PageLoaded As Boolean = False
 
     ''' <summary>
     ''' Runs once, before the first Form1 is built, so the bonus skins are registered before any
@@ -545,17 +545,18 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' The label resets when Counter2 reaches s2.Length-1, so the last character never shows.
-    ''' "Generating......" has 16 characters, so indices 0 to 14 print and the cycle restarts at 15.
+    ''' The label resets when generatingIndex reaches generating.Length-1, so the last character
+    ''' never shows. "Generating......" has 16 characters, so indices 0 to 14 print and the cycle
+    ''' restarts at 15.
     ''' </summary>
     Private Sub Timer2_Tick(sender As Object, e As EventArgs) Handles Timer2.Tick
         Try
-            If (Counter2 = s2.Length - 1) Then
+            If (generatingIndex = generating.Length - 1) Then
                 LabelControl8.Text = ""
-                Counter2 = 0
+                generatingIndex = 0
             End If
-            LabelControl8.Text += Me.s2(Counter2)
-            Counter2 = Counter2 + 1
+            LabelControl8.Text += Me.generating(generatingIndex)
+            generatingIndex = generatingIndex + 1
 
         Catch ex As Exception
 
@@ -564,16 +565,16 @@ Public Class Form1
 
     ''' <summary>
     ''' T1 is enabled in the designer, so this runs from startup. The wrap rule matches Timer2_Tick,
-    ''' and S1's trailing spaces print as blank steps before each reset.
+    ''' and the credits' trailing spaces print as blank steps before each reset.
     ''' </summary>
     Private Sub T1_Tick(sender As Object, e As EventArgs) Handles T1.Tick
         Try
-            If (Counter1 = S1.Length - 1) Then
+            If (creditsIndex = credits.Length - 1) Then
                 LabelControl3.Text = ""
-                Counter1 = 0
+                creditsIndex = 0
             End If
-            LabelControl3.Text += Me.S1(Counter1)
-            Counter1 = Counter1 + 1
+            LabelControl3.Text += Me.credits(creditsIndex)
+            creditsIndex = creditsIndex + 1
 
         Catch ex As Exception
 
@@ -720,12 +721,12 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Once the page title contains "MP4", lt becomes True; Timer3_Tick sets it back to False when
-    ''' it starts Recovery, so each fallback waits for its own page.
+    ''' Once the page title contains "MP4", mp4PageLoaded becomes True; Timer3_Tick sets it back to
+    ''' False when it starts Recovery, so each fallback waits for its own page.
     ''' </summary>
     Private Sub WebBrowser4_DocumentTitleChanged(sender As Object, e As EventArgs) Handles WebBrowser4.DocumentTitleChanged
         If WebBrowser4.DocumentTitle.Contains("MP4") Then
-            lt = True
+            mp4PageLoaded = True
         End If
     End Sub
 
@@ -741,12 +742,12 @@ Public Class Form1
 
 
     ''' <summary>
-    ''' Polls lt every 500 ms, starts Recovery (1500 ms) once, and stops, so Recovery is started
-    ''' only once per Timer3 run.
+    ''' Polls mp4PageLoaded every 500 ms, starts Recovery (1500 ms) once, and stops, so Recovery is
+    ''' started only once per Timer3 run.
     ''' </summary>
     Private Sub Timer3_Tick(sender As Object, e As EventArgs) Handles Timer3.Tick
-        If lt = True Then
-            lt = False
+        If mp4PageLoaded = True Then
+            mp4PageLoaded = False
             Recovery.Start()
             Timer3.Stop()
         End If
@@ -786,7 +787,7 @@ Public Class Form1
             If ListBox1.Items().Count >= 2 Then
                 Try
                     Timer1.Start()
-                    sty = True
+                    linksFound = True
                 Catch ex As Exception
                 End Try
                 Return
