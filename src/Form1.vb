@@ -246,8 +246,7 @@ Public Class Form1
             Try
                 Dim collection As HtmlElementCollection = WebBrowser2.Document.GetElementsByTagName("a")
                 For Each i As HtmlElement In collection
-                    Dim str1 As String = i.GetAttribute("href").ToString()
-                    If str1.Contains(".convert2mp3.net/download.php?id=") Then
+                    If i.GetAttribute("href").Contains(".convert2mp3.net/download.php?id=") Then
                         i.InvokeMember("Click")
 
                     Else
@@ -304,16 +303,15 @@ Public Class Form1
             XtraForm1.ComboBox1.Items.Clear()
             ' A throwaway ListBox used as a string list; elements without a download attribute add
             ' empty strings.
-            Dim ListBoxOne3 As New ListBox
+            Dim attributeValues As New ListBox
             For Each w As HtmlElement In WebBrowser1.Document.All
-                ListBoxOne3.Items.Add(w.GetAttribute("download"))
+                attributeValues.Items.Add(w.GetAttribute("download"))
             Next
 
-            Dim myString3 As String = "3gp"
-            For Each o As Object In ListBoxOne3.Items
+            For Each o As Object In attributeValues.Items
                 ' Keeps names containing any of the five extension substrings in document order;
                 ' the index pairing below depends on that order.
-                If o.contains(myString3) Or o.contains("mp4") Or o.contains("mp3") Or o.contains("webm") Or o.contains("flv") Then
+                If o.contains("3gp") Or o.contains("mp4") Or o.contains("mp3") Or o.contains("webm") Or o.contains("flv") Then
                     ComboBox1.Items.Add(o)
                 End If
 
@@ -321,18 +319,15 @@ Public Class Form1
             'Extraction
 
             Try
-                Dim ListBoxOne5 As New ListBox
                 For Each w As HtmlElement In WebBrowser1.Document.All
-                    ' The href values are appended to ListBoxOne3 after the download names, so the
-                    ' next loop scans both sets.
-                    ListBoxOne3.Items.Add(w.GetAttribute("href"))
+                    ' The href values are appended to attributeValues after the download names, so
+                    ' the next loop scans both sets.
+                    attributeValues.Items.Add(w.GetAttribute("href"))
                 Next
 
-                Dim myString55 As String = "googlevideo"
-
-                For Each o As Object In ListBoxOne3.Items
+                For Each o As Object In attributeValues.Items
                     ' Matching links go to the hidden ListBox2, which each button press clears.
-                    If o.contains(myString55) Or o.contains("videoplayback") Then
+                    If o.contains("googlevideo") Or o.contains("videoplayback") Then
                         ListBox2.Items.Add(o)
                     End If
 
@@ -677,8 +672,7 @@ Public Class Form1
             Try
                 Dim collection As HtmlElementCollection = WebBrowser4.Document.GetElementsByTagName("a")
                 For Each i As HtmlElement In collection
-                    Dim str1 As String = i.GetAttribute("href").ToString()
-                    If str1.Contains("redirect.php?video") Then
+                    If i.GetAttribute("href").Contains("redirect.php?video") Then
                         i.InvokeMember("Click")
 
                     Else
@@ -761,19 +755,16 @@ Public Class Form1
     Private Sub WebBrowser1_StatusTextChanged(sender As Object, e As EventArgs) Handles WebBrowser1.StatusTextChanged
         If XtraForm1.Visible = False And Not LabelControl8.Text.Contains("Done") And Not TextEdit1.Text = "" Then
             Try
-                Dim ListBoxOne2 As New ListBox
-                Dim ListBoxTwo2 As New ListBox
+                Dim titles As New ListBox
                 For Each w As HtmlElement In WebBrowser1.Document.All
-                    ListBoxOne2.Items.Add(w.GetAttribute("title"))
+                    titles.Items.Add(w.GetAttribute("title"))
                 Next
-
-                ' Titles containing this text count as format entries.
-                Dim myString2 As String = "video format"
 
                 ' Each firing scans the whole page, so the list starts again from its titles.
                 ListBox1.Items.Clear()
-                For Each o As Object In ListBoxOne2.Items
-                    If o.contains(myString2) Then
+                For Each o As Object In titles.Items
+                    ' Titles containing this text count as format entries.
+                    If o.contains("video format") Then
                         ListBox1.Items.Add(o)
                     End If
 
@@ -799,8 +790,7 @@ Public Class Form1
                 Try
                     Dim collection As HtmlElementCollection = WebBrowser1.Document.GetElementsByTagName("div")
                     For Each i As HtmlElement In collection
-                        Dim str1 As String = i.GetAttribute("data-hid").ToString()
-                        If str1.Contains("youtube.com") Then
+                        If i.GetAttribute("data-hid").Contains("youtube.com") Then
                             WebBrowser4.Navigate("http://youtubeinmp4.com/youtube.php?video=" & Uri.EscapeDataString(TextEdit1.Text))
                             Timer3.Start()
                             Return
