@@ -71,11 +71,10 @@ Public Class XtraForm1
         ' For example, picking the third format (index 2) selects ListBox2 item 2, and that item's
         ' text becomes the navigation address.
         Form1.ListBox2.SelectedIndex = ComboBoxEdit1.SelectedIndex
-        Dim myObject As String = CStr(Form1.ListBox2.SelectedItem)
-        WebBrowser1.Navigate(myObject)
+        WebBrowser1.Navigate(CStr(Form1.ListBox2.SelectedItem))
         Try
-            ' ListBox2 is cleared only after its item has been read into myObject, while
-            ' navigation continues and reports back through DocumentCompleted.
+            ' ListBox2 is cleared only after its item has been read for the navigation, which
+            ' continues and reports back through DocumentCompleted.
             Form1.ComboBox1.Items.Clear()
             Form1.ListBox1.Items.Clear()
             Form1.ListBox2.Items.Clear()
@@ -118,11 +117,9 @@ Public Class XtraForm1
         SimpleButton1.Visible = True
         SimpleButton1.Text = "Download Video"
 
-        Dim count As Integer
         ' When Form1's text field is empty, a selection change hides this window instead of
         ' leaving it open.
         If Form1.TextEdit1.Text = "" Then
-            count += 1
             Me.Hide()
             Me.Visible = False
             Me.Opacity = 0
