@@ -1,4 +1,4 @@
-''' <summary>Job 5: Extract Mp3 counts down, then Download Mp3 saves the video's audio.</summary>
+''' <summary>Extract Mp3 counts down, then Download Mp3 saves the video's audio.</summary>
 Public Class Mp3Tests
     Inherits ProgramTest
 

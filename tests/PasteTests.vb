@@ -1,4 +1,4 @@
-''' <summary>Job 2: clicking the Url box with a video link on the clipboard shows the video's title.</summary>
+''' <summary>Clicking the Url box with a video link on the clipboard shows the video's title.</summary>
 Public Class PasteTests
     Inherits ProgramTest
 

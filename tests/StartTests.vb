@@ -1,4 +1,4 @@
-''' <summary>Jobs 1 and 6: Form1 opens and types its credits line; its help button opens XtraForm2.</summary>
+''' <summary>Form1 opens and types its credits line; its help button opens XtraForm2.</summary>
 Public Class StartTests
     Inherits ProgramTest
 

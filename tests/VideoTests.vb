@@ -1,4 +1,4 @@
-''' <summary>Jobs 3 and 4: Generate Links lists a video's formats and downloads the chosen one, or falls back.</summary>
+''' <summary>Generate Links lists a video's formats and downloads the chosen one, or falls back.</summary>
 Public Class VideoTests
     Inherits ProgramTest
 
